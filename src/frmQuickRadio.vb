@@ -116,7 +116,7 @@ Public Class frmQuickRadio
     Private Sub butHome_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles butHome.Click
         varPath = 0
         objName(varPath) = "Home"
-        objPath(varPath) = "http://opml.radiotime.com/Browse.ashx?partnerId=YOUR_PARTNER_ID"
+        objPath(varPath) = My.Settings.HomeURL
         LoadURL(objPath(varPath))
         RefreshLocation()
     End Sub

@@ -43,6 +43,15 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://opml.radiotime.com/Browse.ashx?partnerId=YOUR_PARTNER_ID")>  _
+        Public ReadOnly Property HomeURL() As String
+            Get
+                Return CType(Me("HomeURL"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 
