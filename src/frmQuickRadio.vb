@@ -144,17 +144,14 @@ Public Class frmQuickRadio
         Dim key As Microsoft.Win32.RegistryKey
         key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\QuickRadio")
         key.SetValue("Index", varPath)
-        ' At the root the saved Names and Paths are left as they were, and only Index changes.
-        If varPath > 0 Then
-            For i As Integer = 1 To varPath
-                ' "|" is the separator, so a name or URL containing it splits into extra entries
-                ' on reload.
-                strNames = strNames & "|" & objName(i)
-                strPaths = strPaths & "|" & objPath(i)
-            Next
-            key.SetValue("Names", strNames)
-            key.SetValue("Paths", strPaths)
-        End If
+        For i As Integer = 1 To varPath
+            ' "|" is the separator, so a name or URL containing it splits into extra entries
+            ' on reload.
+            strNames = strNames & "|" & objName(i)
+            strPaths = strPaths & "|" & objPath(i)
+        Next
+        key.SetValue("Names", strNames)
+        key.SetValue("Paths", strPaths)
         key.Close()
     End Sub
     Private Sub lstEntry_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstEntry.SelectedIndexChanged
