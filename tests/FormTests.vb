@@ -4,15 +4,16 @@ Public Class FormTests
     Implements IDisposable
 
     Private ReadOnly forms As New List(Of frmQuickRadio)
+    Private Const Port As String = "8731"
 
     Shared Sub New()
-        Dim server As New Threading.Thread(Sub() RadioTime.RadioTimeServer.Main({"8731"}))
+        Dim server As New Threading.Thread(Sub() RadioTime.RadioTimeServer.Main({Port}))
         server.IsBackground = True
         server.Start()
         Threading.Thread.Sleep(1000)
         ' Under the test host My.Settings reads no config file, so HomeURL is pointed at the stand-in
         ' here, as src/app.config does for the program.
-        Type.GetType("QuickRadio.My.MySettings, QuickRadio").GetProperty("Default").GetValue(Nothing)("HomeURL") = "http://127.0.0.1:8731/Browse.ashx"
+        Type.GetType("QuickRadio.My.MySettings, QuickRadio").GetProperty("Default").GetValue(Nothing)("HomeURL") = "http://127.0.0.1:" & Port & "/Browse.ashx"
     End Sub
 
     Public Sub New()
@@ -115,11 +116,12 @@ Public Class FormTests
         Dim form As frmQuickRadio = StartAtHome()
         Activate(form, "Music")
         Activate(form, "Jazz")
-        CType(form.Controls("butBack"), Button).PerformClick()
+        Dim back As Button = form.Controls("butBack")
+        back.PerformClick()
         Assert.Equal(Music, Entries(form))
         Assert.Equal({"Home", "Music"}, Location(form))
-        CType(form.Controls("butBack"), Button).PerformClick()
-        CType(form.Controls("butBack"), Button).PerformClick()
+        back.PerformClick()
+        back.PerformClick()
         Assert.Equal(Root, Entries(form))
         Assert.Equal({"Home"}, Location(form))
     End Sub
