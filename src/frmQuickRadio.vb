@@ -130,8 +130,8 @@ Public Class frmQuickRadio
         Dim key As Microsoft.Win32.RegistryKey
         key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\QuickRadio")
         varPath = key.GetValue("Index")
-        objName = Split(key.GetValue("Names"), "|")
-        objPath = Split(key.GetValue("Paths"), "|")
+        objName = Split(key.GetValue("Names", "Home"), "|")
+        objPath = Split(key.GetValue("Paths", My.Settings.HomeURL), "|")
         ' Split returns only as many entries as were saved, so the arrays are regrown to 128 slots
         ' to allow deeper navigation.
         ReDim Preserve objName(127)

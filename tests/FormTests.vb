@@ -39,6 +39,14 @@ Public Class FormTests
         Return form
     End Function
 
+    Private Shared Sub SaveRoot(ByVal path As String)
+        Dim key As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\QuickRadio")
+        key.SetValue("Index", 0)
+        key.SetValue("Names", "Home")
+        key.SetValue("Paths", path)
+        key.Close()
+    End Sub
+
     Private Shared Sub Raise(ByVal control As Control, ByVal raiser As String, ByVal e As EventArgs)
         control.GetType().GetMethod(raiser, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(control, {e})
     End Sub
@@ -58,6 +66,7 @@ Public Class FormTests
     End Function
 
     Private Shared ReadOnly Root As String() = {"Music:0", "Talk:0", "Quick News:1", "City FM:1", "Harbour Radio:1"}
+    Private Const Unreachable As String = "http://127.0.0.1:1/Browse.ashx"
     Private Shared ReadOnly Music As String() = {"Jazz:0", "Classical:0", "Classic Rock:1"}
 
     <Fact>
@@ -71,6 +80,9 @@ Public Class FormTests
         Assert.NotNull(CType(form.Controls("butHome"), Button).Image)
         Assert.IsType(Of AxWMPLib.AxWindowsMediaPlayer)(form.Controls("Player"))
         Assert.True(form.Controls("lblPowered").Visible)
+        ' Nothing saved yet: the first start lists the root.
+        Assert.Equal(Root, Entries(form))
+        Assert.Equal({"Home"}, Location(form))
     End Sub
 
     <Fact>
@@ -84,11 +96,7 @@ Public Class FormTests
 
     <Fact>
     Public Sub UnreachableServer_EmptiesTheListAndTurnsTheLabelRed()
-        Dim key As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\QuickRadio")
-        key.SetValue("Index", 0)
-        key.SetValue("Names", "Home")
-        key.SetValue("Paths", "http://127.0.0.1:1/Browse.ashx")
-        key.Close()
+        SaveRoot(Unreachable)
         Dim form As frmQuickRadio = Start()
         Assert.Empty(Entries(form))
         Assert.Equal("Powered by RadioTime - Unable to connect to server", form.Controls("lblPowered").Text)
@@ -159,6 +167,7 @@ Public Class FormTests
 
     <Fact>
     Public Sub Location_IsRememberedAtEveryDepth()
+        SaveRoot(Unreachable)
         StartAtHome().Close()
         Assert.Equal(Root, Entries(Start()))
 
